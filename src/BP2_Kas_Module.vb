@@ -2,18 +2,18 @@ Imports System.IO
 Module BP2_Kas_Module
     Private Declare Function GetTempPath Lib "kernel32" _
     Alias "GetTempPathA" _
-    (ByVal nBufferLength As Long, _
-    ByVal lpBuffer As String) As Long
-    Public Declare Function GetVersion Lib "kernel32" () As Long
+    (ByVal nBufferLength As Integer, _
+    ByVal lpBuffer As String) As Integer
+    Public Declare Function GetVersion Lib "kernel32" () As Integer
     Private Declare Function WaitForSingleObject Lib _
-    "kernel32" (ByVal hHandle As Long, _
-    ByVal dwMilliseconds As Long) As Long
+    "kernel32" (ByVal hHandle As IntPtr, _
+    ByVal dwMilliseconds As Integer) As Integer
     Private Declare Function OpenProcess Lib "kernel32" _
-        (ByVal dwAccess As Long, _
+        (ByVal dwAccess As Integer, _
         ByVal fInherit As Integer, _
-        ByVal hObject As Long) As Long
+        ByVal hObject As Integer) As IntPtr
     Private Declare Function CloseHandle Lib "kernel32" _
-       (ByVal hObject As Long) As Long
+       (ByVal hObject As IntPtr) As Integer
     Public kan As StreamWriter
     Public Liczba_przes, Ssa_ob, Ssa_ch As Object
     Public Const mm As String = " mm", kNm2 As String = " kN/m2", kGm2 As String = " kG/m2", cm4m As String = " cm4/m"
@@ -55,7 +55,7 @@ Module BP2_Kas_Module
     Function WaitForProcess(ByVal taskId As Long, Optional ByVal milliseconds As Long = _
     -1) As Boolean
         Const SYNCHRONIZE As Long = &H100000
-        Dim lHandle As Long
+        Dim lHandle As IntPtr
         ' SYNCHRONIZE is the only access right the wait needs.
         lHandle = OpenProcess(SYNCHRONIZE, -1, taskId)
         ' The default of -1 waits without a time limit. The result is False only when the wait
@@ -66,7 +66,7 @@ Module BP2_Kas_Module
     Private buffer As String, length As Integer, err As Integer
 
     Public Function TemporaryDirectory() As String
-
+        buffer = Space(512)
         length = CInt(GetTempPath(Len(buffer), buffer))
         TemporaryDirectory = Left(buffer, length)
     End Function
@@ -107,47 +107,51 @@ Module BP2_Kas_Module
     Sub Czytaj_cfg()
         Dim pomKr As Integer
         FileOpen(1, Application.StartupPath & "\B2Main.cfg", OpenMode.Input)
-        Input(1, Jezyk)
-        FileClose(1)
-        '***************************************************************
-        FileOpen(1, Application.StartupPath & "\BP2Kas.cfg", OpenMode.Input)
-        rob = LineInput(1)
-        Input(1, Schema)
-        Input(1, robstr)
-        ' Maps the scheme to a span count, e.g. 0→1, 1→2, 2→3, 3→2, 4→3.
-        Liczba_przes = Schema + 1
-        If Liczba_przes > 3 Then Liczba_przes = Liczba_przes - 2
-        Input(1, L)
-        ' Each robstr read discards the label that Zapisz_cfg prints after the values.
-        Input(1, robstr)
-        Input(1, b)
-        Input(1, robstr)
-        Input(1, Obc_ob)
-        Input(1, Obc_ch)
-        Input(1, robstr)
-        Input(1, Ssa_ob)
-        Input(1, Ssa_ch)
-        Input(1, robstr)
-        Input(1, Ugie)
-        Input(1, robstr)
-        Input(1, TypWym)
-        Input(1, robstr)
-        Input(1, Nr_t)
-        Input(1, robstr)
-        Input(1, pom)
-        Nagl4 = pom
-        Input(1, pom)
-        Nagl6 = pom
-        Input(1, Fire_yes)
-        Input(1, Fire_lim)
-        Input(1, robstr)
-        Input(1, Nr_stali)
-        Input(1, robstr)
-        For pomKr = 1 To 3
-            Input(1, LSt(pomKr))
+        Try
+            Input(1, Jezyk)
+            FileClose(1)
+            '***************************************************************
+            FileOpen(1, Application.StartupPath & "\BP2Kas.cfg", OpenMode.Input)
+            rob = LineInput(1)
+            Input(1, Schema)
             Input(1, robstr)
-        Next pomKr
-        FileClose(1)
+            ' Maps the scheme to a span count, e.g. 0→1, 1→2, 2→3, 3→2, 4→3.
+            Liczba_przes = Schema + 1
+            If Liczba_przes > 3 Then Liczba_przes = Liczba_przes - 2
+            Input(1, L)
+            ' Each robstr read discards the label that Zapisz_cfg prints after the values.
+            Input(1, robstr)
+            Input(1, b)
+            Input(1, robstr)
+            Input(1, Obc_ob)
+            Input(1, Obc_ch)
+            Input(1, robstr)
+            Input(1, Ssa_ob)
+            Input(1, Ssa_ch)
+            Input(1, robstr)
+            Input(1, Ugie)
+            Input(1, robstr)
+            Input(1, TypWym)
+            Input(1, robstr)
+            Input(1, Nr_t)
+            Input(1, robstr)
+            ' The title lines are read whole, as a comma in them would split an Input field.
+            pom = Trim(LineInput(1))
+            Nagl4 = pom
+            pom = Trim(LineInput(1))
+            Nagl6 = pom
+            Input(1, Fire_yes)
+            Input(1, Fire_lim)
+            Input(1, robstr)
+            Input(1, Nr_stali)
+            Input(1, robstr)
+            For pomKr = 1 To 3
+                Input(1, LSt(pomKr))
+                Input(1, robstr)
+            Next pomKr
+        Finally
+            FileClose(1)
+        End Try
     End Sub
 
     Sub Czytaj_Msg()

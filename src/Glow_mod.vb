@@ -48,9 +48,10 @@ L0:
                 WyjscieSng = False
                 Exit Function
             Case Else
+                WyjscieSng = False
         End Select
 
-        MsgBox(Komunikat & " " & Format(Err, ""), 48, "TORTATO")
+        MsgBox(Komunikat & " " & Format(Err.Number, ""), 48, "TORTATO")
         Exit Function
 
     End Function

@@ -64,13 +64,13 @@ Public Class KasetyTests
     <Fact>
     Public Sub Closing_SavesSettingsThatCzytajCfgReadsBack()
         Dim Okno As Global.KasetyK.Kasety = PokazKasety()
-        Nagl4 = "Magazyn B"
+        Nagl4 = "Magazyn B, hala 2"
         Nagl6 = ""
         Jezyk = 1
         Okno.Close()
         Nagl4 = "x" : Nagl6 = "x" : Jezyk = 0 : L = 0 : b = 0 : Obc_ob = 0 : Ssa_ch = 0 : LSt(2) = 0
         Czytaj_cfg()
-        Assert.Equal({"Magazyn B", ""}, {Nagl4, Nagl6})
+        Assert.Equal({"Magazyn B, hala 2", ""}, {Nagl4, Nagl6})
         Assert.Equal(1, Jezyk)
         Assert.Equal({4500.0!, 600.0!, 1.25!, 0.9!}, {L, b, Obc_ob, Obc_ch})
         Assert.Equal({0.8, 0.6}, {CDbl(Ssa_ob), CDbl(Ssa_ch)})
@@ -120,6 +120,23 @@ Public Class KasetyTests
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = Poprzednia
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub CzytajSng_OverflowShowsMessageAndGivesZero()
+        Dim Podpis As String = Nothing
+        Using Zegar As New Timer With {.Interval = 200}
+            AddHandler Zegar.Tick,
+                Sub()
+                    Zegar.Stop()
+                    Dim Komunikat As Form = Application.OpenForms(Application.OpenForms.Count - 1)
+                    Podpis = Komunikat.Text
+                    Komunikat.Close()
+                End Sub
+            Zegar.Start()
+            Assert.Equal(0!, CzytajSng("1e60"))
+        End Using
+        Assert.Equal("TORTATO", Podpis)
     End Sub
 
 End Class
