@@ -67,7 +67,7 @@ Module BP2_Kas_Module
 
     Public Function TemporaryDirectory() As String
         buffer = Space(512)
-        length = CInt(GetTempPath(Len(buffer), buffer))
+        length = GetTempPath(Len(buffer), buffer)
         TemporaryDirectory = Left(buffer, length)
     End Function
 
