@@ -72,8 +72,7 @@ Module BP2_Kas_Module
     End Function
 
     Public Function NaszFor(liczba As Single, A As String) As String
-        rob = Format(liczba, A)
-        NaszFor = Replace(rob, ",", ".")
+        NaszFor = Replace(Format(liczba, A), ",", ".")
     End Function
     Sub Zapisz_cfg()
         FileOpen(1, Application.StartupPath & "\BP2Kas.cfg", OpenMode.Output)
@@ -136,10 +135,8 @@ Module BP2_Kas_Module
             Input(1, Nr_t)
             Input(1, robstr)
             ' The title lines are read whole, as a comma in them would split an Input field.
-            pom = Trim(LineInput(1))
-            Nagl4 = pom
-            pom = Trim(LineInput(1))
-            Nagl6 = pom
+            Nagl4 = Trim(LineInput(1))
+            Nagl6 = Trim(LineInput(1))
             Input(1, Fire_yes)
             Input(1, Fire_lim)
             Input(1, robstr)
@@ -155,8 +152,6 @@ Module BP2_Kas_Module
     End Sub
 
     Sub Czytaj_Msg()
-        Dim Dod As Integer
-        Dod = 0
         ' Language codes above 2 fall back to 1. The files end in pl, gb and ro for codes 0, 1 and
         ' 2.
         If Jezyk > 2 Then Jezyk = 1
