@@ -51,7 +51,7 @@ L0:
                 WyjscieSng = False
         End Select
 
-        MsgBox(Komunikat & " " & Format(Err.Number, ""), 48, "TORTATO")
+        MsgBox(Komunikat & " " & Format(Err.Number, ""), MsgBoxStyle.Exclamation, "TORTATO")
         Exit Function
 
     End Function
