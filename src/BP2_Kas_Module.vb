@@ -71,8 +71,8 @@ Module BP2_Kas_Module
         TemporaryDirectory = Left(buffer, length)
     End Function
 
-    Public Function NaszFor(liczba As Single, A As String) As String
-        NaszFor = Replace(Format(liczba, A), ",", ".")
+    Public Function NaszFor(liczba As Single, Wzor As String) As String
+        NaszFor = Replace(Format(liczba, Wzor), ",", ".")
     End Function
     Sub Zapisz_cfg()
         FileOpen(1, Application.StartupPath & "\BP2Kas.cfg", OpenMode.Output)
