@@ -55,13 +55,13 @@ Module BP2_Kas_Module
     Function WaitForProcess(ByVal taskId As Long, Optional ByVal milliseconds As Long = _
     -1) As Boolean
         Const SYNCHRONIZE As Long = &H100000
-        Dim lHandle As IntPtr
+        Dim hProcess As IntPtr
         ' SYNCHRONIZE is the only access right the wait needs.
-        lHandle = OpenProcess(SYNCHRONIZE, -1, taskId)
+        hProcess = OpenProcess(SYNCHRONIZE, -1, taskId)
         ' The default of -1 waits without a time limit. The result is False only when the wait
         ' call returns -1.
-        WaitForProcess = (WaitForSingleObject(lHandle, milliseconds) <> -1)
-        Call CloseHandle(lHandle)
+        WaitForProcess = (WaitForSingleObject(hProcess, milliseconds) <> -1)
+        Call CloseHandle(hProcess)
     End Function
     Private buffer As String, length As Integer, err As Integer
 
